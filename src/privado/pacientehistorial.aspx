@@ -1,4 +1,4 @@
-<%@ Page Language="VB" AutoEventWireup="false" CodeFile="pacientehistorial.aspx.vb" Inherits="privado_pacientehistorial" %>
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="pacientehistorial.aspx.vb" Inherits="privado_pacientehistorial" %>
 
 <%@ Register assembly="AjaxControlToolkit" namespace="AjaxControlToolkit" tagprefix="cc1" %>
 
