@@ -1,0 +1,1 @@
+<%@ Page Language="VB" AutoEventWireup="false" CodeBehind="logout.aspx.vb" Inherits="privado_logout" %>

@@ -1,0 +1,55 @@
+Imports MySqlConnector
+Imports OpenQA.Selenium.Chrome
+Imports OpenQA.Selenium.Support.UI
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The history screen of the running site (SITE_URL, else http://127.0.0.1:8080/) in headless Chromium,
+' signed in as the test doctor; the tests' own rows go into the database (CLINICA_DB) once.
+Public Class Pantalla
+    Implements IDisposable
+
+    Public Shared ReadOnly Url As String = If(Environment.GetEnvironmentVariable("SITE_URL"), "http://127.0.0.1:8080/")
+    Public Shared ReadOnly Hoy As String = Date.Today.ToString("yyyy-MM-dd")
+    Public ReadOnly B As ChromeDriver
+
+    Shared Sub New()
+        Using cn As New MySqlConnection(If(Environment.GetEnvironmentVariable("CLINICA_DB"), "Server=127.0.0.1;Database=clinica;User ID=clinica;Password=clinica"))
+            cn.Open()
+            Dim c = New MySqlCommand("DELETE FROM consulta WHERE idconsulta BETWEEN 91001 AND 91009; DELETE FROM paciente WHERE idpaciente IN (9101, 9102);
+                REPLACE INTO usuario VALUES ('tmedico', 'tclave');
+                INSERT INTO paciente VALUES (9101, 'Xiomara', 'Quispe'), (9102, 'Wenceslao', 'Yupanqui');
+                INSERT INTO consulta VALUES (91001, 9101, 'tmedico', @hoy, 'Amoxicilina 500 mg cada 8 horas'), (91002, 9101, 'tmedico', @hoy - INTERVAL 1 DAY, ''),
+                    (91003, 9101, 'totro', @hoy, 'x'), (91004, 9102, 'tmedico', @hoy, 'Ibuprofeno')", cn)
+            c.Parameters.AddWithValue("@hoy", Hoy)
+            c.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Sub New(Optional clave As String = "tclave")
+        Dim o As New ChromeOptions With {.BinaryLocation = "/usr/bin/chromium"}
+        o.AddArguments("--headless", "--no-sandbox", "--disable-gpu", "--disable-background-networking", "--disable-component-update", "--no-first-run")
+        B = New ChromeDriver(ChromeDriverService.CreateDefaultService("/usr/bin", "chromedriver"), o)
+        B.Navigate().GoToUrl(Url & "privado/pacientehistorial.aspx")
+        B.FindElement(By.Id("txtusuario")).SendKeys("tmedico")
+        B.FindElement(By.Id("txtclave")).SendKeys(clave)
+        B.FindElement(By.Id("btningresar")).Click()
+    End Sub
+
+    Public Function Esperar(Of T)(condicion As Func(Of IWebDriver, T)) As T
+        Return New WebDriverWait(B, TimeSpan.FromSeconds(10)).Until(condicion)
+    End Function
+
+    Public Function Visible(css As String) As IWebElement
+        Return Esperar(Function(d) d.FindElements(By.CssSelector(css)).FirstOrDefault(Function(e) e.Displayed))
+    End Function
+
+    ' The ids (idpaciente|idconsulta) of the listed consultations, once the list shows n of them.
+    Public Function Consultas(n As Integer) As String()
+        Return Esperar(Function(d) If(d.FindElements(By.CssSelector("#divpacientespordia input")).Count = n, d.FindElements(By.CssSelector("#divpacientespordia input")).Select(Function(e) e.GetAttribute("id")).ToArray(), Nothing))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        B.Quit()
+    End Sub
+End Class
