@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="WSConsultamedica.asmx.vb" Class="WSConsultamedica" %>

@@ -1,0 +1,1 @@
+<%@ WebService Language="VB" CodeBehind="WSPaciente.asmx.vb" Class="WSPaciente" %>
