@@ -6,13 +6,13 @@ Public Class WSConsultamedica
 
     <WebMethod()>
     Public Function ConsultaCreaPacientesPorCodigo(usuario As String, idpaciente As String) As List(Of Dictionary(Of String, Object))
-        Return Filas(Consultas & "c.idpaciente = @p1 ORDER BY c.fecha, c.idconsulta", usuario, idpaciente)
+        Return Filas(Consultas & "c.idpaciente = @p1", usuario, idpaciente)
     End Function
 
     ' fecha: yyyy.mm.dd
     <WebMethod()>
     Public Function ConsultaCreaPacientesAtendidos(usuario As String, fecha As String) As List(Of Dictionary(Of String, Object))
-        Return Filas(Consultas & "c.fecha = @p1 ORDER BY c.idconsulta", usuario, fecha)
+        Return Filas(Consultas & "c.fecha = @p1", usuario, fecha)
     End Function
 
     ' idreceta is the consultation's id; answers the page that shows its prescription, or an ERROR text.

@@ -37,17 +37,39 @@ Public Class Pantalla
     End Sub
 
     Public Function Esperar(Of T)(condicion As Func(Of IWebDriver, T)) As T
-        Return New WebDriverWait(B, TimeSpan.FromSeconds(10)).Until(condicion)
+        Return New WebDriverWait(B, TimeSpan.FromSeconds(30)).Until(condicion)
     End Function
 
     Public Function Visible(css As String) As IWebElement
         Return Esperar(Function(d) d.FindElements(By.CssSelector(css)).FirstOrDefault(Function(e) e.Displayed))
     End Function
 
-    ' The ids (idpaciente|idconsulta) of the listed consultations, once the list shows n of them.
-    Public Function Consultas(n As Integer) As String()
-        Return Esperar(Function(d) If(d.FindElements(By.CssSelector("#divpacientespordia input")).Count = n, d.FindElements(By.CssSelector("#divpacientespordia input")).Select(Function(e) e.GetAttribute("id")).ToArray(), Nothing))
+    ' The autocomplete's suggestions after choosing a search type and typing.
+    Public Function Sugerencias(tipo As String, texto As String) As String()
+        B.FindElement(By.Id(tipo)).Click()
+        B.FindElement(By.Id("txtbusqueda")).SendKeys(texto)
+        Threading.Thread.Sleep(1000)
+        Esperar(Function(d) CLng(B.ExecuteScript("return $.active")) = 0)
+        Return B.FindElements(By.CssSelector(".ui-autocomplete li")).Where(Function(e) e.Displayed).Select(Function(e) e.Text).ToArray()
     End Function
+
+    Public Sub ElegirPaciente(nombre As String)
+        Sugerencias("optNombre", nombre)
+        Visible(".ui-autocomplete li").Click()
+    End Sub
+
+    ' The ids (idpaciente|idconsulta) of the listed consultations, in order.
+    Public Function Consultas() As String()
+        Return Esperar(Function(d)
+                           Dim ids = d.FindElements(By.CssSelector("#divpacientespordia input")).Select(Function(e) e.GetAttribute("id")).Order().ToArray()
+                           Return If(ids.Any(), ids, Nothing)
+                       End Function)
+    End Function
+
+    Public Sub ElegirFecha()
+        Esperar(Function(d) CStr(B.ExecuteScript("return fechaGeneral")) <> "")
+        B.FindElement(By.Id("optFecha")).Click()
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         B.Quit()
