@@ -10,19 +10,16 @@ Public Class Pantalla
     Implements IDisposable
 
     Public Shared ReadOnly Url As String = If(Environment.GetEnvironmentVariable("SITE_URL"), "http://127.0.0.1:8080/")
-    Public Shared ReadOnly Hoy As String = Date.Today.ToString("yyyy-MM-dd")
     Public ReadOnly B As ChromeDriver
 
     Shared Sub New()
         Using cn As New MySqlConnection(If(Environment.GetEnvironmentVariable("CLINICA_DB"), "Server=127.0.0.1;Database=clinica;User ID=clinica;Password=clinica"))
             cn.Open()
-            Dim c = New MySqlCommand("DELETE FROM consulta WHERE idconsulta BETWEEN 91001 AND 91009; DELETE FROM paciente WHERE idpaciente IN (9101, 9102);
+            Call New MySqlCommand("DELETE FROM consulta WHERE idconsulta BETWEEN 91001 AND 91009; DELETE FROM paciente WHERE idpaciente IN (9101, 9102);
                 REPLACE INTO usuario VALUES ('tmedico', 'tclave');
                 INSERT INTO paciente VALUES (9101, 'Xiomara', 'Quispe'), (9102, 'Wenceslao', 'Yupanqui');
-                INSERT INTO consulta VALUES (91001, 9101, 'tmedico', @hoy, 'Amoxicilina 500 mg cada 8 horas'), (91002, 9101, 'tmedico', @hoy - INTERVAL 1 DAY, ''),
-                    (91003, 9101, 'totro', @hoy, 'x'), (91004, 9102, 'tmedico', @hoy, 'Ibuprofeno')", cn)
-            c.Parameters.AddWithValue("@hoy", Hoy)
-            c.ExecuteNonQuery()
+                INSERT INTO consulta VALUES (91001, 9101, 'tmedico', CURDATE(), 'Amoxicilina 500 mg cada 8 horas'), (91002, 9101, 'tmedico', CURDATE() - INTERVAL 1 DAY, ''),
+                    (91003, 9101, 'totro', CURDATE(), 'x'), (91004, 9102, 'tmedico', CURDATE(), 'Ibuprofeno')", cn).ExecuteNonQuery()
         End Using
     End Sub
 
