@@ -2,8 +2,7 @@ Public Class ConsultaTests
     <Fact>
     Sub PacienteListaSusConsultasConElMedico()
         Using p As New Pantalla()
-            p.ElegirPaciente("iomar")
-            Assert.Equal({"9101|91001", "9101|91002"}, p.Consultas())
+            Assert.Equal({"9101|91001", "9101|91002"}, p.ElegirPaciente("iomar"))
         End Using
     End Sub
 

@@ -30,7 +30,9 @@ Public Class Pantalla
         B.Navigate().GoToUrl(Url & "privado/pacientehistorial.aspx")
         B.FindElement(By.Id("txtusuario")).SendKeys("tmedico")
         B.FindElement(By.Id("txtclave")).SendKeys(clave)
-        B.FindElement(By.Id("btningresar")).Click()
+        Dim boton = B.FindElement(By.Id("btningresar"))
+        boton.Click()
+        Esperar(Function(d) Not d.FindElements(By.Id("btningresar")).Contains(boton))
     End Sub
 
     Public Function Esperar(Of T)(condicion As Func(Of IWebDriver, T)) As T
@@ -50,10 +52,12 @@ Public Class Pantalla
         Return B.FindElements(By.CssSelector(".ui-autocomplete li")).Where(Function(e) e.Displayed).Select(Function(e) e.Text).ToArray()
     End Function
 
-    Public Sub ElegirPaciente(nombre As String)
+    ' Chooses the patient and answers the listed consultations.
+    Public Function ElegirPaciente(nombre As String) As String()
         Sugerencias("optNombre", nombre)
         Visible(".ui-autocomplete li").Click()
-    End Sub
+        Return Consultas()
+    End Function
 
     ' The ids (idpaciente|idconsulta) of the listed consultations, in order.
     Public Function Consultas() As String()

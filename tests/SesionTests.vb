@@ -20,7 +20,7 @@ Public Class SesionTests
     Sub CerrarSesionPideIngresoOtraVez()
         Using p As New Pantalla()
             p.B.FindElement(By.LinkText("Cerrar sesion")).Click()
-            Assert.Contains("/login.aspx", p.B.Url)
+            Assert.True(p.Esperar(Function(d) d.Url.Contains("/login.aspx")))
             p.B.Navigate().GoToUrl(Pantalla.Url & "privado/pacientehistorial.aspx")
             Assert.Contains("/login.aspx?ReturnUrl=", p.B.Url)
         End Using
