@@ -254,7 +254,7 @@
                     var filas = [];
                     $.each(msg.d, function () {
                         var boton = $('<input type="button" class="stylefacecompleto"/>')
-                            .val('' + this.nombrepaciente)
+                            .val(this.nombrepaciente)
                             .attr('id', this.idpaciente + '|' + this.idconsulta);
                         filas.push($('<tr></tr>').append('<td></td>').append($('<td></td>').append(boton))[0]);
                     });
@@ -277,7 +277,7 @@
                     var filas = [];
                     $.each(msg.d, function () {
                         var boton = $('<input type="button" class="stylefacecompleto"/>')
-                            .val('' + this.nombrepaciente)
+                            .val(this.nombrepaciente)
                             .attr('id', this.idpaciente + '|' + this.idconsulta);
                         filas.push($('<tr></tr>').append('<td></td>').append($('<td></td>').append(boton))[0]);
                     });
