@@ -382,7 +382,7 @@
                             <p>
                           <label>Tipo de Busqueda</label>            
                           <input type = "radio"
-                                 name = "radSize"
+                                 name = "radTipoBusqueda"
                                  id = "optCodigo"
                                  value = "small"
                                  checked = "checked"
@@ -390,19 +390,19 @@
                           <label for = "optCodigo">Codigo</label>
           
                           <input type = "radio"
-                                 name = "radSize"
+                                 name = "radTipoBusqueda"
                                  id = "optNombre"
                                  value = "medium" class="optTipoBusqueda" />
                           <label for = "optNombre">Nombre</label>
  
                           <input type = "radio"
-                                 name = "radSize"
+                                 name = "radTipoBusqueda"
                                  id = "optApellido"
                                  value = "large" class="optTipoBusqueda" />
                           <label for = "optApellido" >Apellido</label>
 
                           <input type = "radio"
-                                 name = "radSize"
+                                 name = "radTipoBusqueda"
                                  id = "optFecha"
                                  value = "large" class="optTipoBusquedaFecha" />
                           <label for = "optFecha" >Fecha</label>
